@@ -53,7 +53,7 @@ Public Class MyCharacter
             MyHealLevel = Value
             ' Each setter rewrites its attribute and saves the whole file immediately. It relies
             ' on LoadXML having created the node and every attribute.
-            MyXML.SelectSingleNode(String.Format("//Root/{0}", MyID)).Attributes("HealLevel").Value = CStr(MyHealLevel)
+            MyXML.SelectSingleNode(String.Format("//Root/ID{0}", MyID)).Attributes("HealLevel").Value = CStr(MyHealLevel)
             MyXML.Save(MyXMLFile)
         End Set
     End Property
@@ -64,7 +64,7 @@ Public Class MyCharacter
         End Get
         Set(ByVal Value As Integer)
             MyStaminaLevel = Value
-            MyXML.SelectSingleNode(String.Format("//Root/{0}", MyID)).Attributes("StaminaLevel").Value = CStr(MyStaminaLevel)
+            MyXML.SelectSingleNode(String.Format("//Root/ID{0}", MyID)).Attributes("StaminaLevel").Value = CStr(MyStaminaLevel)
             MyXML.Save(MyXMLFile)
         End Set
     End Property
@@ -75,7 +75,7 @@ Public Class MyCharacter
         End Get
         Set(ByVal Value As Integer)
             MyManaLevel = Value
-            MyXML.SelectSingleNode(String.Format("//Root/{0}", MyID)).Attributes("ManaLevel").Value = CStr(MyManaLevel)
+            MyXML.SelectSingleNode(String.Format("//Root/ID{0}", MyID)).Attributes("ManaLevel").Value = CStr(MyManaLevel)
             MyXML.Save(MyXMLFile)
         End Set
     End Property
@@ -86,7 +86,7 @@ Public Class MyCharacter
         End Get
         Set(ByVal Value As Integer)
             MyHealThreashold = Value
-            MyXML.SelectSingleNode(String.Format("//Root/{0}", MyID)).Attributes("HealThreashold").Value = CStr(MyHealThreashold)
+            MyXML.SelectSingleNode(String.Format("//Root/ID{0}", MyID)).Attributes("HealThreashold").Value = CStr(MyHealThreashold)
             MyXML.Save(MyXMLFile)
         End Set
     End Property
@@ -97,7 +97,7 @@ Public Class MyCharacter
         End Get
         Set(ByVal Value As Integer)
             MyStaminaThreashold = Value
-            MyXML.SelectSingleNode(String.Format("//Root/{0}", MyID)).Attributes("StaminaThreashold").Value = CStr(MyStaminaThreashold)
+            MyXML.SelectSingleNode(String.Format("//Root/ID{0}", MyID)).Attributes("StaminaThreashold").Value = CStr(MyStaminaThreashold)
             MyXML.Save(MyXMLFile)
         End Set
     End Property
@@ -108,7 +108,7 @@ Public Class MyCharacter
         End Get
         Set(ByVal Value As Integer)
             MyManaThreashold = Value
-            MyXML.SelectSingleNode(String.Format("//Root/{0}", MyID)).Attributes("ManaThreashold").Value = CStr(MyManaThreashold)
+            MyXML.SelectSingleNode(String.Format("//Root/ID{0}", MyID)).Attributes("ManaThreashold").Value = CStr(MyManaThreashold)
             MyXML.Save(MyXMLFile)
         End Set
     End Property
@@ -119,7 +119,7 @@ Public Class MyCharacter
         End Get
         Set(ByVal Value As Integer)
             MyEquipWand = Value
-            MyXML.SelectSingleNode(String.Format("//Root/{0}", MyID)).Attributes("EquipWand").Value = CStr(MyEquipWand)
+            MyXML.SelectSingleNode(String.Format("//Root/ID{0}", MyID)).Attributes("EquipWand").Value = CStr(MyEquipWand)
             MyXML.Save(MyXMLFile)
         End Set
     End Property
@@ -147,10 +147,10 @@ Public Class MyCharacter
             MyXML.AppendChild(MyXML.CreateElement("Root"))
         End If
 
-        Node = MyXML.SelectSingleNode(String.Format("//Root/{0}", MyID))
+        Node = MyXML.SelectSingleNode(String.Format("//Root/ID{0}", MyID))
 
         If Node Is Nothing Then
-            Node = MyXML.SelectSingleNode("Root").AppendChild(MyXML.CreateElement(CStr(MyID)))
+            Node = MyXML.SelectSingleNode("Root").AppendChild(MyXML.CreateElement("ID" & MyID))
             Node.Attributes.Append(MyXML.CreateAttribute("Name")).Value = MyName
             Node.Attributes.Append(MyXML.CreateAttribute("HealLevel")).Value = CStr(0)
             Node.Attributes.Append(MyXML.CreateAttribute("StaminaLevel")).Value = CStr(0)

@@ -1,0 +1,34 @@
+Imports System.IO
+Imports Xunit
+
+''' <summary>
+''' All tests share Settings.xml and BuffMeProfiles.xml beside BuffMe.dll, so they stay in this one
+''' class, whose tests xunit runs one at a time, and each starts with neither file.
+''' </summary>
+Public Class MyCharacterTests
+    Private ReadOnly Folder As String = Path.GetDirectoryName(GetType(MyCharacter).Assembly.Location)
+
+    Public Sub New()
+        File.Delete(Path.Combine(Folder, "Settings.xml"))
+        File.Delete(Path.Combine(Folder, "BuffMeProfiles.xml"))
+    End Sub
+
+    <Fact>
+    Public Sub PropertiesAreSavedAndReadBackForEachID()
+        Dim Alice As New MyCharacter(1342177281, "Alice")
+        Alice.HealLevel = 7
+        Alice.StaminaLevel = 6
+        Alice.ManaLevel = 5
+        Alice.HealThreashold = 50
+        Alice.StaminaThreashold = 45
+        Alice.ManaThreashold = 30
+        Alice.EquipWand = 1
+        Dim Bob As New MyCharacter(1342177282, "Bob")
+        Bob.ManaLevel = 3
+
+        Alice = New MyCharacter(1342177281, "Alice")
+        Bob = New MyCharacter(1342177282, "Bob")
+        Assert.Equal({7, 6, 5, 50, 45, 30, 1}, {Alice.HealLevel, Alice.StaminaLevel, Alice.ManaLevel, Alice.HealThreashold, Alice.StaminaThreashold, Alice.ManaThreashold, Alice.EquipWand})
+        Assert.Equal({0, 0, 3, 60, 75, 40, 0}, {Bob.HealLevel, Bob.StaminaLevel, Bob.ManaLevel, Bob.HealThreashold, Bob.StaminaThreashold, Bob.ManaThreashold, Bob.EquipWand})
+    End Sub
+End Class
