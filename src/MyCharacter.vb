@@ -138,8 +138,6 @@ Public Class MyCharacter
     Private Sub LoadXML()
         Dim Node As XmlNode
 
-        If My.Computer.FileSystem.FileExists(AppPath & "\BuffMeProfiles.xml") Then OldFileFound = True
-
         If My.Computer.FileSystem.FileExists(MyXMLFile) Then
             MyXML.Load(MyXMLFile)
         Else
@@ -150,6 +148,7 @@ Public Class MyCharacter
         Node = MyXML.SelectSingleNode(String.Format("//Root/ID{0}", MyID))
 
         If Node Is Nothing Then
+            If My.Computer.FileSystem.FileExists(AppPath & "\BuffMeProfiles.xml") Then OldFileFound = True
             Node = MyXML.SelectSingleNode("Root").AppendChild(MyXML.CreateElement("ID" & MyID))
             Node.Attributes.Append(MyXML.CreateAttribute("Name")).Value = MyName
             Node.Attributes.Append(MyXML.CreateAttribute("HealLevel")).Value = CStr(0)
@@ -176,8 +175,8 @@ Public Class MyCharacter
         MyXML.Save(MyXMLFile)
 
         ' The import runs only after the node exists and has been saved, because each setter looks
-        ' the node up again. While the older file exists, this runs on every construction, so a
-        ' matching profile overwrites the stored values each time.
+        ' the node up again. It runs only when this character's node was just created, so a value
+        ' changed afterwards is not overwritten at the next construction.
         If OldFileFound Then UpgradeXML()
     End Sub
 

@@ -31,4 +31,20 @@ Public Class MyCharacterTests
         Assert.Equal({7, 6, 5, 50, 45, 30, 1}, {Alice.HealLevel, Alice.StaminaLevel, Alice.ManaLevel, Alice.HealThreashold, Alice.StaminaThreashold, Alice.ManaThreashold, Alice.EquipWand})
         Assert.Equal({0, 0, 3, 60, 75, 40, 0}, {Bob.HealLevel, Bob.StaminaLevel, Bob.ManaLevel, Bob.HealThreashold, Bob.StaminaThreashold, Bob.ManaThreashold, Bob.EquipWand})
     End Sub
+
+    <Fact>
+    Public Sub OldProfileIsImportedAtFirstLoginOnly()
+        File.WriteAllText(Path.Combine(Folder, "BuffMeProfiles.xml"),
+            "<Profiles>" &
+            "<Character Name=""Alice"" Heal=""1"" Stamina=""1"" Mana=""1"" HealThreashold=""10"" StaminaThreashold=""10"" ManaThreashold=""10"" Wand=""0""/>" &
+            "<Character Name=""Bob"" Heal=""9"" Stamina=""9"" Mana=""9"" HealThreashold=""90"" StaminaThreashold=""90"" ManaThreashold=""90"" Wand=""9""/>" &
+            "<Character Name=""Alice"" Heal=""4"" Stamina=""3"" Mana=""2"" HealThreashold=""55"" StaminaThreashold=""65"" ManaThreashold=""35"" Wand=""1""/>" &
+            "</Profiles>")
+
+        Dim Alice As New MyCharacter(1342177281, "Alice")
+        Assert.Equal({4, 3, 2, 55, 65, 35, 1}, {Alice.HealLevel, Alice.StaminaLevel, Alice.ManaLevel, Alice.HealThreashold, Alice.StaminaThreashold, Alice.ManaThreashold, Alice.EquipWand})
+        Alice.HealLevel = 8
+
+        Assert.Equal(8, New MyCharacter(1342177281, "Alice").HealLevel)
+    End Sub
 End Class
