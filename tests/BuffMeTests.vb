@@ -1,11 +1,12 @@
 Imports System.IO
+Imports Decal.Adapter
 Imports Xunit
 
 ''' <summary>
 ''' All tests share Settings.xml and BuffMeProfiles.xml beside BuffMe.dll, so they stay in this one
 ''' class, whose tests xunit runs one at a time, and each starts with neither file.
 ''' </summary>
-Public Class MyCharacterTests
+Public Class BuffMeTests
     Private ReadOnly Folder As String = Path.GetDirectoryName(GetType(MyCharacter).Assembly.Location)
 
     Public Sub New()
@@ -46,5 +47,20 @@ Public Class MyCharacterTests
         Alice.HealLevel = 8
 
         Assert.Equal(8, New MyCharacter(1342177281, "Alice").HealLevel)
+    End Sub
+
+    <Fact>
+    Public Sub LoginThroughPluginCoreCreatesTheEntryWithDefaults()
+        Dim Core As New CoreManager
+        Dim Plugin As New PluginCore
+        Plugin.Start(Core)
+        Core.CharacterFilter.Login(1342177281, "Alice")
+        Plugin.Unload()
+        Core.CharacterFilter.Login(1342177282, "Bob")
+
+        Dim Settings As New Xml.XmlDocument
+        Settings.Load(Path.Combine(Folder, "Settings.xml"))
+        Assert.Equal("<ID1342177281 Name=""Alice"" HealLevel=""0"" StaminaLevel=""0"" ManaLevel=""0"" HealThreashold=""60"" StaminaThreashold=""75"" ManaThreashold=""40"" EquipWand=""0"" />", Settings.SelectSingleNode("Root/ID1342177281").OuterXml)
+        Assert.Null(Settings.SelectSingleNode("Root/ID1342177282"))
     End Sub
 End Class
