@@ -63,4 +63,16 @@ Public Class BuffMeTests
         Assert.Equal("<ID1342177281 Name=""Alice"" HealLevel=""0"" StaminaLevel=""0"" ManaLevel=""0"" HealThreashold=""60"" StaminaThreashold=""75"" ManaThreashold=""40"" EquipWand=""0"" />", Settings.SelectSingleNode("Root/ID1342177281").OuterXml)
         Assert.Null(Settings.SelectSingleNode("Root/ID1342177282"))
     End Sub
+
+    <Fact>
+    Public Sub CastStackItemHoldsItsValuesAsGiven()
+        Dim Item As New CastStackItem(1234, "Heal Self", 1342177281)
+        Assert.Equal({"1234", "Heal Self", "1342177281"}, {CStr(Item.SpellID), Item.Name, CStr(Item.ObjectID)})
+    End Sub
+
+    <Fact>
+    Public Sub PluginOptionsHaveTheirDefaults()
+        Dim Options = BuffMe.My.MySettings.Default
+        Assert.Equal({"10", "60", "True", "170", "70", "False", "//"}, {CStr(Options.HUDPosX), CStr(Options.HUDPosY), CStr(Options.HUDVisible), CStr(Options.HUDWidth), CStr(Options.HUDHeight), CStr(Options.FilterMagic), Options.Previx})
+    End Sub
 End Class
