@@ -35,7 +35,7 @@ Public Class CastStackItem
     End Property
     Public Property Name() As String
         Get
-            If mName = "" Then mName = ""
+            If mName Is Nothing Then mName = ""
             Return mName
         End Get
         Set(ByVal Value As String)
