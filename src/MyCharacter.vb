@@ -151,16 +151,16 @@ Public Class MyCharacter
             If My.Computer.FileSystem.FileExists(AppPath & "\BuffMeProfiles.xml") Then OldFileFound = True
             Node = MyXML.SelectSingleNode("Root").AppendChild(MyXML.CreateElement("ID" & MyID))
             Node.Attributes.Append(MyXML.CreateAttribute("Name")).Value = MyName
-            Node.Attributes.Append(MyXML.CreateAttribute("HealLevel")).Value = CStr(0)
-            Node.Attributes.Append(MyXML.CreateAttribute("StaminaLevel")).Value = CStr(0)
-            Node.Attributes.Append(MyXML.CreateAttribute("ManaLevel")).Value = CStr(0)
-            Node.Attributes.Append(MyXML.CreateAttribute("HealThreashold")).Value = CStr(60)
-            Node.Attributes.Append(MyXML.CreateAttribute("StaminaThreashold")).Value = CStr(75)
-            Node.Attributes.Append(MyXML.CreateAttribute("ManaThreashold")).Value = CStr(40)
-            Node.Attributes.Append(MyXML.CreateAttribute("EquipWand")).Value = CStr(0)
+            Node.Attributes.Append(MyXML.CreateAttribute("HealLevel")).Value = "0"
+            Node.Attributes.Append(MyXML.CreateAttribute("StaminaLevel")).Value = "0"
+            Node.Attributes.Append(MyXML.CreateAttribute("ManaLevel")).Value = "0"
+            Node.Attributes.Append(MyXML.CreateAttribute("HealThreashold")).Value = "60"
+            Node.Attributes.Append(MyXML.CreateAttribute("StaminaThreashold")).Value = "75"
+            Node.Attributes.Append(MyXML.CreateAttribute("ManaThreashold")).Value = "40"
+            Node.Attributes.Append(MyXML.CreateAttribute("EquipWand")).Value = "0"
         End If
 
-        ' CInt throws if an attribute is missing or not a whole number, so a hand-edited file can
+        ' This throws if an attribute is missing or not a number, so a hand-edited file can
         ' stop construction here.
         MyHealLevel = CInt(Node.Attributes("HealLevel").Value)
         MyStaminaLevel = CInt(Node.Attributes("StaminaLevel").Value)
